@@ -60,7 +60,7 @@ Module CalvoRoConst
     Public Const CONFIG_DEFAULT_EDITOR As String = "notepad.exe"
 
     'Logファイル名
-    Public Const LOG_FILE_NAME As String = CalvoRo.CalvoRoConst.APP_SHORT_NAME & ".log"
+    Public Const LOG_FILE_NAME As String = Global.CalvoRo.CalvoRoConst.APP_SHORT_NAME & ".log"
 
     '-----------------------------------------------------------------------------------------------
     'レジストリデータキー関連定数

@@ -1389,7 +1389,7 @@ Module PublicModule
         ' The default Date value stands for "not given" and is replaced by Now. Because xDate is
         ' ByRef, a caller's variable holding that value is overwritten.
         If xDate = #12:00:00 AM# Then xDate = Now                                '時刻指定がない場合　現在の時刻
-        Return Format(Year(xDate), "0000") & Format(Month(xDate), "00") & Format(Day(xDate), "00")
+        Return Format(Year(xDate), "0000") & Format(Month(xDate), "00") & Format(DateAndTime.Day(xDate), "00")
 
     End Function
 
@@ -1403,7 +1403,7 @@ Module PublicModule
     Public Function GetDateYYYYsMMsDD(Optional ByRef xDate As Date = #12:00:00 AM#, Optional ByRef xSeparetor As String = "/") As String
 
         If xDate = #12:00:00 AM# Then xDate = Now        '時刻指定がない場合　現在の時刻
-        Return Format(Year(xDate), "0000") & xSeparetor & Format(Month(xDate), "00") & xSeparetor & Format(Day(xDate), "00")
+        Return Format(Year(xDate), "0000") & xSeparetor & Format(Month(xDate), "00") & xSeparetor & Format(DateAndTime.Day(xDate), "00")
 
     End Function
 

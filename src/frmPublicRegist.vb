@@ -33,7 +33,7 @@ Friend Class frmPublicRegist
         ' Each attempt waits at least 0.8 s, plus 1.5 s more on a wrong key.
         Call Sleep(800)
 
-        If TsAppFmSetRegist(TxtRegistKey.Text, TxtMailAddress.Text) = True Then
+        If PribeZoSetRegist(TxtRegistKey.Text, TxtMailAddress.Text) = True Then
             If bBeepFlag = True Then Beep()
             Call MsgInformation("ご登録頂き、有難う御座います。")
 
