@@ -1,0 +1,59 @@
+Imports Xunit
+
+''' <summary>The start-up chain BelvoVan_PublicInitial: terms consent, first-start record, licence check.</summary>
+Public Class StartChainTests
+
+    <Fact>
+    Public Sub FirstStartAsksConsentRecordsItAndRunsUnregisteredInLimitedMode()
+        Dim notice1 As String = "", notice2 As String = ""
+        Dim acceptEnabled As Boolean
+        Dim firstSeen As New List(Of String), secondSeen As New List(Of String)
+
+        OnUiThread(
+            Sub()
+                FreshRegistry()
+                Using driver As New DialogDriver()
+                    driver.Answer(Of frmPublicInfo)(
+                        Sub(terms)
+                            ScrollToEnd(terms.TxtInfo)
+                            acceptEnabled = WaitFor(Function() terms.ChkAccept.Enabled)
+                            terms.ChkAccept.Checked = True
+                            terms.BtnOK.PerformClick()
+                        End Sub)
+                    driver.Answer(Of frmPublicNotice)(
+                        Sub(notice)
+                            notice1 = notice.TxtNotice1.Text
+                            notice2 = notice.TxtNotice2.Text
+                            notice.BtnOK.PerformClick()
+                        End Sub)
+                    BelvoVan_PublicInitial()
+                    firstSeen.AddRange(driver.Seen)
+                End Using
+            End Sub)
+
+        Assert.Equal({"frmPublicInfo", "frmPublicNotice"}, firstSeen)
+        Assert.True(acceptEnabled)
+        Assert.NotEqual("", GetRegString2(REG_ENT_INFOAPPROVAL_DATE, REG_KEY_COMMON))
+        Assert.Equal(1, GetRegDword2(REG_ENT_INFOAPPROVAL_FLAG, REG_KEY_COMMON))
+        Assert.NotEqual("", GetRegString2(REG_ENT_INSTALL_DATE, REG_KEY_COMMON))
+        Assert.Equal("CalvoRo はシェアウェアです。", notice1)
+        Assert.Equal("未登録の場合は機能に制限があります。全ての機能をご利用いただくためには、登録キーを取得して頂く必要があります。", notice2)
+        Assert.False(IsRegisted)
+        Assert.Equal(APP_RUN_MODE_LIMIT_C, dProcessMode)
+        Assert.True(IsLimitMode())
+
+        Dim installed As String = GetRegString2(REG_ENT_INSTALL_DATE, REG_KEY_COMMON)
+        OnUiThread(
+            Sub()
+                Using driver As New DialogDriver()
+                    driver.Answer(Of frmPublicNotice)(Sub(notice) notice.BtnOK.PerformClick())
+                    BelvoVan_PublicInitial()
+                    secondSeen.AddRange(driver.Seen)
+                End Using
+            End Sub)
+
+        Assert.Equal({"frmPublicNotice"}, secondSeen)
+        Assert.Equal(installed, GetRegString2(REG_ENT_INSTALL_DATE, REG_KEY_COMMON))
+    End Sub
+
+End Class
