@@ -59,6 +59,12 @@ Friend Module Ui
         dProcessMode = APP_SHAREWARE_NO_LIMIT
     End Sub
 
+    ''' <summary>Records the consent that the first start gives to the terms.</summary>
+    Public Sub GiveConsent()
+        SetRegString2(REG_ENT_INFOAPPROVAL_DATE, "2026/12/01 10:20:30", REG_KEY_COMMON)
+        SetRegDword2(REG_ENT_INFOAPPROVAL_FLAG, 1, REG_KEY_COMMON)
+    End Sub
+
     ''' <summary>Pumps messages until done holds; False after five seconds.</summary>
     Public Function WaitFor(ByVal done As Func(Of Boolean)) As Boolean
         Dim limit As Date = Date.Now.AddSeconds(5)
@@ -89,9 +95,9 @@ Friend Module Ui
 End Module
 
 ''' <summary>
-''' Answers the dialogs that show while it lives: each visible form of a type given to Answer
+''' Answers the modal dialogs that show while it lives: each one of a type given to Answer
 ''' gets its step, posted to the form's own message loop; a message box is closed and its text
-''' kept; any other form is closed. Seen lists each dialog in the order it showed.
+''' kept; any other dialog is closed. Seen lists each dialog in the order it showed.
 ''' </summary>
 Friend NotInheritable Class DialogDriver
     Implements IDisposable
@@ -112,7 +118,7 @@ Friend NotInheritable Class DialogDriver
     Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
         handled.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Visible OrElse handled.Contains(f) Then Continue For
+            If Not f.Visible OrElse Not f.Modal OrElse handled.Contains(f) Then Continue For
             handled.Add(f)
             Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             If text IsNot Nothing Then
