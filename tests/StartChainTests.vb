@@ -56,4 +56,51 @@ Public Class StartChainTests
         Assert.Equal(installed, GetRegString2(REG_ENT_INSTALL_DATE, REG_KEY_COMMON))
     End Sub
 
+    <Fact>
+    Public Sub NoticeOpensTheTermsAndTheRegistrationAndStaysOpenAfterThem()
+        Dim seen As New List(Of String), stayedOpen As Boolean
+        OnUiThread(
+            Sub()
+                FreshRegistry()
+                GiveConsent()
+                Using driver As New DialogDriver()
+                    driver.Answer(Of frmPublicNotice)(
+                        Sub(notice)
+                            notice.BtnInfo.PerformClick()
+                            notice.BtnRegist.PerformClick()
+                            stayedOpen = notice.Visible
+                            notice.BtnOK.PerformClick()
+                        End Sub)
+                    driver.Answer(Of frmPublicInfo)(Sub(terms) terms.BtnOK.PerformClick())
+                    BelvoVan_PublicInitial()
+                    seen.AddRange(driver.Seen)
+                End Using
+            End Sub)
+
+        Assert.Equal({"frmPublicNotice", "frmPublicInfo", "frmPublicRegist"}, seen)
+        Assert.True(stayedOpen)
+        Assert.Equal(1, GetRegDword2(REG_ENT_INFOAPPROVAL_FLAG, REG_KEY_COMMON))
+        Assert.False(IsRegisted)
+    End Sub
+
+    <Fact>
+    Public Sub LicenceCheckRefusesARegistrationDateWithoutItsKeyData()
+        Dim seen As New List(Of String)
+        OnUiThread(
+            Sub()
+                FreshRegistry()
+                GiveConsent()
+                SetRegString2(REG_ENT_REG_DATE, "2026/12/02 11:22:33", REG_KEY_COMMON)
+                Using driver As New DialogDriver()
+                    driver.Answer(Of frmPublicNotice)(Sub(notice) notice.BtnOK.PerformClick())
+                    BelvoVan_PublicInitial()
+                    seen.AddRange(driver.Seen)
+                End Using
+            End Sub)
+
+        Assert.Equal({"frmPublicNotice"}, seen)
+        Assert.False(IsRegisted)
+        Assert.Equal(APP_RUN_MODE_LIMIT_C, dProcessMode)
+    End Sub
+
 End Class
