@@ -83,6 +83,7 @@ Friend Module PublicConfig
                 Exit Function
         End Select
 
+        FileClose(ConfigFile)                       ' 読み込み中のエラーでもファイルをクローズする
         GetConfigValue = ret
         Exit Function
 
@@ -115,6 +116,7 @@ Friend Module PublicConfig
         Dim NewFileName As String
         Dim NewConfig As String
         Dim maked As Boolean
+        Dim ConfigName As String
         '''''''''''''''''''''''''''''''''''''''''''''
         ' 実処理部
         '''''''''''''''''''''''''''''''''''''''''''''
@@ -143,10 +145,10 @@ Friend Module PublicConfig
             temp = LTrim(temp)                          ' 前技の空白を落とす
             ' 空行, コメント文でない
             If temp <> "" And Left(temp, 1) <> "#" Then
-                ' コンフィグに含まれる空白を落とす
-                temp = Replace(temp, " ", "")
+                ' 比較用にコンフィグに含まれる空白を落とす（書き戻す行はそのまま）
+                ConfigName = Replace(temp, " ", "")
                 ' 指定されたコンフィグ名が含まれている
-                If LCase(Left(temp, Len(xValueName) + 1)) = LCase(xValueName & "=") Then
+                If LCase(Left(ConfigName, Len(xValueName) + 1)) = LCase(xValueName & "=") Then
                     temp = NewConfig            ' 指定された値に置換する
                     maked = True                ' 更新フラグ「真」
                 End If
@@ -180,6 +182,11 @@ ErrorProc:
             Case 53
                 ' ファイルをクローズする
                 FileClose(OldFile)
+            Case Else
+                ' 両ファイルをクローズし、旧ファイルが残っていれば書きかけの新ファイルを消す
+                FileClose(OldFile)
+                If NewFile <> 0 Then FileClose(NewFile)
+                If Dir(xFileName) <> "" And Dir(NewFileName) <> "" Then Kill(NewFileName)
         End Select
 
     End Sub
