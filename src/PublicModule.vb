@@ -115,6 +115,7 @@ Module PublicModule
     Public Const PROCESS_VM_OPERATION As Short = &H8
     Public Const PROCESS_VM_READ As Short = &H10
     Public Const PROCESS_VM_WRITE As Short = &H20
+    Public Const PROCESS_TERMINATE As Short = &H1
     Public Const SIZEOF_PROCESSENTRY32 As Integer = 296
     ''' <summary>
     ''' &amp;HF is the OR of the four snapshot flags: 1, 2, 4 and 8.
@@ -559,10 +560,12 @@ Module PublicModule
             Ptr = InStr(Ptr, Str1, vbCr)
             If Ptr = 0 Then
                 Err = True
+                Ptr = Len(Str1)        '最後のcrマーク以降の文字列もすべて付加する
             End If
             ReturnStr = ReturnStr & Left(Str1, Ptr) & vbCr
             Ptr = Ptr + 1
             Str1 = Mid(Str1, Ptr)
+            Ptr = 1                    '切り詰めた文字列の先頭から次を探す
         Loop
 
         GetVBReturnCode = ReturnStr
@@ -955,6 +958,7 @@ Module PublicModule
             ' and "dir\".
             pFirstPos = InStr((pFirstPos + 1), Left(pszFullPath, (Len(pszFullPath) - 1)), "\")   '次の"\"位置を探索（最終の1つ手前まで）
             If pFirstPos = 0 Then                        '未検出場合　前回の位置が末尾の開始位置
+                If pFirstSavePos = 1 And Left(pszFullPath, 1) <> "\" Then pFirstSavePos = 0 '"\"がない場合は全体がファイル名
                 pszDir = Left(pszFullPath, pFirstSavePos)        '前回の位置までがフォルダパス
                 pszFile = Right(pszFullPath, Len(pszFullPath) - pFirstSavePos)       '以降が末尾
                 Exit Do
@@ -983,8 +987,9 @@ Module PublicModule
             ' goes to neither side. "file.tar.gz" gives "file.tar" and "gz".
             pFirstPos = InStr((pFirstPos + 1), Left(pszFullPath, (Len(pszFullPath) - 1)), ".")   '次の"."位置を探索（最終の1つ手前まで）
             If pFirstPos = 0 Then        '未検出場合　前回の位置が末尾の開始位置
+                If pFirstSavePos = 1 And Left(pszFullPath, 1) <> "." Then pFirstSavePos = Len(pszFullPath) + 1 '"."がない場合は全体がファイル名
                 pszFile = Left(pszFullPath, (pFirstSavePos - 1))        '前回の位置の手前までがファイル名
-                pszExt = Right(pszFullPath, (Len(pszFullPath) - pFirstSavePos))        '以降が拡張子
+                pszExt = Mid(pszFullPath, pFirstSavePos + 1)        '以降が拡張子
                 Exit Do
             End If
         Loop
@@ -1011,6 +1016,7 @@ Module PublicModule
                 ' The dot is kept and pszExt is appended after it, so pszExt must be given without
                 ' a dot. "report.csv" with "txt" gives "report.txt".
                 ChangeFileExt = Left(pszFullPath, pFirstSavePos)        '前回の位置（"."）まで
+                If pFirstSavePos = 1 And Left(pszFullPath, 1) <> "." Then ChangeFileExt = pszFullPath & "." '"."がない場合は末尾に付ける
                 Exit Do
 
             End If
@@ -1289,9 +1295,9 @@ Module PublicModule
     '戻り値：   存在ならTRUE    Else   FALSE
     '********************************************************************************
     Public Function CheckRegSubKey2(ByVal RegKey As String) As Boolean
-        Dim sRet As String
+        Dim sRet As RegistryKey
 
-        sRet = CInt(RegRootKey.GetValue("xxx", 0))
+        sRet = RegRootKey.OpenSubKey(RegKey)
         If sRet Is Nothing Then Return False Else Return True
 
     End Function
@@ -1796,7 +1802,7 @@ ThrowError:
         xObj.Enabled = True
         ' Only controls whose names start with TXT, CMB, LST or DIR (any case) get a new back
         ' colour. All others change only Enabled.
-        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.BackColor = HKEY_CURRENT_CONFIG            'ウインドウ背景色(&H80000005)
+        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.BackColor = SystemColors.Window            'ウインドウ背景色(&H80000005)
         Return True     'TRUE
     End Function
 
@@ -1808,7 +1814,7 @@ ThrowError:
     '********************************************************************************
     Public Function ObjDisable(ByRef xObj As Object) As Boolean
         xObj.Enabled = False
-        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.BackColor = &H8000000F            'ボタン面の色
+        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.BackColor = SystemColors.Control            'ボタン面の色(&H8000000F)
         Return True 'TRUE
     End Function
 
@@ -1821,7 +1827,7 @@ ThrowError:
     '戻り値:
     '********************************************************************************
     Public Function ObjWarningON(ByRef xObj As Object, Optional ByRef xColor As Short = &HFF) As Boolean
-        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.ForeColor = xColor
+        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.ForeColor = ColorTranslator.FromOle(xColor)
         Return True
     End Function
 
@@ -1833,7 +1839,7 @@ ThrowError:
     '戻り値:
     '********************************************************************************
     Public Function ObjWarningOFF(ByRef xObj As Object) As Boolean
-        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.ForeColor = &H80000012   'ボタンテキストの色
+        If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.ForeColor = SystemColors.ControlText   'ボタンテキストの色(&H80000012)
         Return True
     End Function
 
@@ -2007,8 +2013,9 @@ ThrowError:
                     End If
 
                     ' Pre-creates Columns.Count + 1 subitems, indexes 0 through Columns.Count, so
-                    ' that later assignments by index find a slot.
-                    For j = 0 To xList.Columns.Count
+                    ' that later assignments by index find a slot. The line number in subitem 0 is
+                    ' kept.
+                    For j = cntCol To xList.Columns.Count
                         If myLi.SubItems.Count > j Then
                             myLi.SubItems(j).Text = ""
                         Else
@@ -2080,7 +2087,7 @@ ThrowError:
                 FileClose(f)
                 Exit Function
             Case Else
-
+                FileClose(f)                                                                    '読み込み中のエラーでもファイルを閉じる
         End Select
 
     End Function
@@ -2123,7 +2130,7 @@ ThrowError:
             If Val(caAddr(i)) > 254 Then Exit Function
 
             For n = 1 To Len(caAddr(i))
-                If (Asc(Mid(caAddr(i), n, 1)) > Asc("f") Or (Asc(Mid(caAddr(i), n, 1)) < Asc("a") And Asc(Mid(caAddr(i), n, 1)) > Asc("F")) Or (Asc(Mid(caAddr(i), n, 1)) < Asc("A") And Asc(Mid(caAddr(i), n, 1)) > Asc("9")) Or (Asc(Mid(caAddr(i), n, 1)) < Asc("0"))) Then Exit Function
+                If (Asc(Mid(caAddr(i), n, 1)) > Asc("9") Or (Asc(Mid(caAddr(i), n, 1)) < Asc("0"))) Then Exit Function
 
             Next
         Next
@@ -2172,7 +2179,7 @@ ThrowError:
                 FileClose(f)
                 Exit Sub
             Case Else
-
+                FileClose(f)                                                                    '読み込み中のエラーでもファイルを閉じる
         End Select
 
     End Sub
@@ -2203,7 +2210,7 @@ ThrowError:
                 FileClose(f)
                 Exit Sub
             Case Else
-
+                FileClose(f)                                                                    '書き込み中のエラーでもファイルを閉じる
         End Select
 
     End Sub
@@ -2583,9 +2590,9 @@ ThrowError:
         ' Row 1 holds the headers. The header loop starts at list column 1, so column 0 gets no
         ' header cell.
         PrintLine(f, StrLine)
-        ' List column j goes to sheet column X = j. In the data rows below, it goes to X = j + 1.
+        ' List column j goes to sheet column X = j + 1, as in the data rows below.
         For j = 1 To (xList.Columns.Count - 1)
-            StrLine = "F;P0;FG0C;X" & STrim(j)
+            StrLine = "F;P0;FG0C;X" & STrim(j + 1)
             PrintLine(f, StrLine)
             StrLine = "C;K" & """" & xList.Columns(j).Text & """"
             PrintLine(f, StrLine)
@@ -2629,7 +2636,7 @@ ThrowError:
                 FileClose(f)
                 Exit Function
             Case Else
-
+                FileClose(f)                                                                    '書き込み中のエラーでもファイルを閉じる
         End Select
 
     End Function
@@ -2667,9 +2674,10 @@ ThrowError:
 
             '*** プロセスidリストを順に調べる
             For nPID = 1 To (cbNeeded / 4) - 1
-                ' Both query and VM-read rights are needed to read a module path. Processes that
+                ' Query and VM-read rights are needed to read a module path, and the terminate
+                ' right lets TerminateProcessFromName end the returned process. Processes that
                 ' refuse them return 0 and are passed over without any error.
-                hProcess = OpenProcess(PROCESS_QUERY_INFORMATION Or PROCESS_VM_READ, 0, dwlpdwPIDs(nPID))
+                hProcess = OpenProcess(PROCESS_QUERY_INFORMATION Or PROCESS_VM_READ Or PROCESS_TERMINATE, 0, dwlpdwPIDs(nPID))
 
                 If hProcess Then
                     If EnumProcessModules(hProcess, hMod, 0, dwlpdwSize) <> 0 Then
@@ -2733,6 +2741,7 @@ ThrowError:
             Else
                 TerminateProcessFromName = rc
             End If
+            Call CloseHandle(hProcess)             'GetProcessHandleFromNameが開いたハンドルを閉じる
         End If
 
     End Function
@@ -3064,7 +3073,7 @@ PostProc:
     '戻り値：  設定数
     'NOTE: 上にあるほど、同じ高さでは左にあるほど小さい値が設定される
     '********************************************************************************
-    Public Function SetTabIndexAuto(ByVal xForm As Form) As Integer
+    Public Function SetTabIndexAuto(ByVal xForm As Control) As Integer
         Dim iRet As Integer = 0                                    '処理結果
         Dim c As Control                                            '処理対象コントロール
         Dim sort As New SortedList()                             'ソート用リスト

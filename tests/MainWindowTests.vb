@@ -26,7 +26,7 @@ Public Class MainWindowTests
     Public Sub AboutShowsTitleVersionMakerAndTheUnregisteredStateUnderATrialTitle()
         Dim title As String = "", version As String = "", maker As String = "", registMsg As String = ""
         Dim registVisible As Boolean, mainTitle As String = ""
-        Dim seen As New List(Of String)
+        Dim seen As New List(Of String), linksTabOrder As New List(Of String)
         OnUiThread(
             Sub()
                 Using driver As New DialogDriver()
@@ -37,6 +37,7 @@ Public Class MainWindowTests
                             maker = about.LblCreator_0.Text
                             registMsg = about.lblRegistMsg.Text
                             registVisible = about.Regist.Visible
+                            linksTabOrder.AddRange(about.GroupBox1.Controls.Cast(Of Control)().OrderBy(Function(c) c.TabIndex).Select(Function(c) c.Name))
                             about.Regist.PerformClick()
                             about.OK.PerformClick()
                         End Sub)
@@ -51,6 +52,8 @@ Public Class MainWindowTests
         Assert.Equal("By Nanairo Studio", maker)
         Assert.Equal("ご利用登録はVectorのシェアレジサービスまでお願いします。", registMsg)
         Assert.True(registVisible)
+        ' SetTabIndexAuto orders the controls inside a group box too: by row, then by column.
+        Assert.Equal({"LblInfo", "lblURL_1_Title", "lblURL_1", "lblURL_2_Title", "lblURL_2", "LblMail0", "LblMail"}, linksTabOrder)
         Assert.Equal({"frmPublicAbout", "frmPublicRegist"}, seen)
     End Sub
 
