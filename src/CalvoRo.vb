@@ -1,6 +1,5 @@
 Module CalvoRo
 
-#Region " Core Class Making "
     Public xDataFileDir As String
     Public xConfigFilePath As String
     Public xListFilePath As String
@@ -12,8 +11,6 @@ Module CalvoRo
     ''' characters first.
     ''' </summary>
     Public Declare Function GetFileNameFromHwnd Lib "TsWndFunc.dll" (ByVal hwnd As Integer, ByVal lpszFileName As String, ByVal nSize As Integer) As Integer
-
-#End Region
 
     ''' <summary>
     ''' In Windows Forms menu text, "&amp;1" makes 1 the access key.
