@@ -121,9 +121,9 @@ Friend Class frmPublicAbout
         lblURL_1.Text = "https://www.nanairo-studio.example/"
 
         Dim IsHowToUse As Boolean = True
-        lblURL_2_Title.Text = "Vectorダウンロードページ: "
+        lblURL_2_Title.Text = PRIBEZO_HP_URL_2_TITLE
         lblURL_2.Left = lblURL_2_Title.Right + 3
-        lblURL_2.Text = "http://www.vector.co.jp"
+        lblURL_2.Text = PRIBEZO_HP_URL_2
 
         Dim IsMail As Boolean = False
 
@@ -156,7 +156,7 @@ Friend Class frmPublicAbout
 
     Private Sub LblUrl_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblURL_2.Click
         Dim Ret As Integer
-        Ret = ShellExecute(Me.Handle.ToInt32, "open", "http://www.vector.co.jp", 1, My.Application.Info.DirectoryPath, 0)
+        Ret = ShellExecute(Me.Handle.ToInt32, "open", PRIBEZO_HP_URL_2, 1, My.Application.Info.DirectoryPath, 0)
     End Sub
 
     Private Sub LblMail_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LblMail.Click

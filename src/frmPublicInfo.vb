@@ -22,8 +22,8 @@ Public Class frmPublicInfo
     '
 
     ' Form_Load() プロパティの設定
-    Public dActionMode As Integer = 10
-    Public sInputFileName As String = ".\License.txt"
+    Public dActionMode As Integer = FRM_INFO_MODE_PERMISSION
+    Public sInputFileName As String = APP_LICENSE_FILE
     Private bOK As Boolean = False  ' ありえないキャンセルを防ぐ
 
     Structure SCROLLINFO
@@ -60,13 +60,13 @@ Public Class frmPublicInfo
         Dim sr As StreamReader
 
 
-        If dActionMode = 10 Then
+        If dActionMode = FRM_INFO_MODE_PERMISSION Then
             LblInfo.Text = "本アプリケーションのご利用に際して、下記内容をご確認ください。"
             Me.Text = "ご使用条件"
             BtnOK.Text = "利用開始"
             BtnCancel.Text = "終了(同意しません)"
 
-        ElseIf dActionMode = 11 Then
+        ElseIf dActionMode = FRM_INFO_MODE_PERMISSION_REDISP Then
             LblInfo.Text = "本アプリケーションのご利用条件は以下のとおりです。"
             Me.Text = "ご使用条件"
             BtnOK.Text = "OK"
@@ -75,7 +75,7 @@ Public Class frmPublicInfo
             BtnCancel.Visible = False
             ChkAccept.Visible = False
 
-        ElseIf dActionMode = 2 Then
+        ElseIf dActionMode = FRM_INFO_MODE_INFORMATION Then
             LblInfo.Text = "本アプリケーションの概要です。"
             Me.Text = "アプリケーション概要"
             BtnOK.Text = "OK"
@@ -87,7 +87,7 @@ Public Class frmPublicInfo
 
         ' If consent was given before, the box starts ticked and bOK is True, so closing keeps the
         ' consent.
-        If GetRegDword2("ConditionApprovalFlag", "CommonData") = 1 Then
+        If GetRegDword2(REG_ENT_INFOAPPROVAL_FLAG, REG_KEY_COMMON) = 1 Then
             ChkAccept.Enabled = True
             ChkAccept.Checked = True
             bOK = True
@@ -126,11 +126,11 @@ Public Class frmPublicInfo
         bOK = True
 
         ' The date is written only on the first approval and kept on later ones.
-        If GetRegString2("ConditionApprovalDate", "CommonData") = "" Then
-            SetRegString2("ConditionApprovalDate", Format(Now, "yyyy/MM/dd HH:mm:ss"), "CommonData")
+        If GetRegString2(REG_ENT_INFOAPPROVAL_DATE, REG_KEY_COMMON) = "" Then
+            SetRegString2(REG_ENT_INFOAPPROVAL_DATE, Format(Now, "yyyy/MM/dd HH:mm:ss"), REG_KEY_COMMON)
         End If
 
-        SetRegDword2("ConditionApprovalFlag", 1, "CommonData")
+        SetRegDword2(REG_ENT_INFOAPPROVAL_FLAG, 1, REG_KEY_COMMON)
 
         Me.Close()
     End Sub
@@ -147,7 +147,7 @@ Public Class frmPublicInfo
     ''' </summary>
     Private Sub frmPublicInfo_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Not bOK Then
-            SetRegDword2("ConditionApprovalFlag", 0, "CommonData")
+            SetRegDword2(REG_ENT_INFOAPPROVAL_FLAG, 0, REG_KEY_COMMON)
             Me.DialogResult = DialogResult.Cancel
         Else
             Me.DialogResult = DialogResult.OK

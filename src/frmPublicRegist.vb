@@ -38,7 +38,7 @@ Friend Class frmPublicRegist
             Call MsgInformation("ご登録頂き、有難う御座います。")
 
             'アプリケーションの起動モードを通常モードに変更
-            Call SetRegProcessMode(500)
+            Call SetRegProcessMode(APP_RUN_MODE_FULL)
             ' Yes makes frmPublicNotice close as well.
             Me.DialogResult = Windows.Forms.DialogResult.Yes
             Me.Close()
