@@ -238,10 +238,10 @@ Friend Module PublicConst
         ' Vendor_Debug\CalvoRo\".
         If bDebugFlag Then   ' デバッグモードFlag = 真なら
             ' デバッグモード用のRoot(ソフトウエアキーのパス)を自動設定する
-            xRegRootStr = SOFTWARE_REG_KEY_DBG + "CalvoRo\"
+            xRegRootStr = SOFTWARE_REG_KEY_DBG + REG_ROOT_APL
         Else
             ' The trailing backslash lets subkey names be appended directly.
-            xRegRootStr = SOFTWARE_REG_KEY + "CalvoRo\"
+            xRegRootStr = SOFTWARE_REG_KEY + REG_ROOT_APL
         End If
 
         xRegStartupStr = STARTUP_REG_KEY

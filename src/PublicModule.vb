@@ -380,7 +380,7 @@ Module PublicModule
             sNull = vbNullString
             ' Debug builds look for the title with this suffix. The main window's title must carry
             ' exactly the same text for the duplicate check to find it.
-            iHwnd = FindWindow(sNull, WndName & " -> Debugモード！")        'タイトルに"-> Debugモード！"文字列を追加したものでウインドウを検索
+            iHwnd = FindWindow(sNull, WndName & PUBLIC_DEBUG_WND_TITLE)        'タイトルに"-> Debugモード！"文字列を追加したものでウインドウを検索
         Else
             ' vbNullString passes a null class name, so any window class with this exact title
             ' matches.
@@ -1144,8 +1144,8 @@ Module PublicModule
         ' CreateSubKey opens the key if it exists, creates it otherwise, and returns it writable.
         RegRootKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(PublicConst.xRegRootStr)       'アプリのルートキーを設定する
         RegStartupUserKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(PublicConst.xRegStartupStr)
-        Call CreateRegKey2("CommonData")
-        Call CreateRegKey2("AppData")
+        Call CreateRegKey2(REG_KEY_COMMON)
+        Call CreateRegKey2(REG_KEY_APPDATA)
 
     End Sub
 
@@ -1826,7 +1826,7 @@ ThrowError:
     ' xColor                   色
     '戻り値:
     '********************************************************************************
-    Public Function ObjWarningON(ByRef xObj As Object, Optional ByRef xColor As Short = &HFF) As Boolean
+    Public Function ObjWarningON(ByRef xObj As Object, Optional ByRef xColor As Short = COLOR_NO_RED) As Boolean
         If UCase(Left(xObj.Name, 3)) = "TXT" Or UCase(Left(xObj.Name, 3)) = "CMB" Or UCase(Left(xObj.Name, 3)) = "LST" Or UCase(Left(xObj.Name, 3)) = "DIR" Then xObj.ForeColor = ColorTranslator.FromOle(xColor)
         Return True
     End Function
@@ -2415,14 +2415,14 @@ ThrowError:
     ' xMsg                     付加メッセージ
     '戻り値：  エラーコードに対応した文字列
     '********************************************************************************
-    Public Function GetErrorMsg(ByRef xErrNum As Integer, Optional ByRef xType As Integer = 1, Optional ByRef xMsg As String = "") As String
+    Public Function GetErrorMsg(ByRef xErrNum As Integer, Optional ByRef xType As Integer = ERR_MSG_TYPE_VB, Optional ByRef xMsg As String = "") As String
         ' xType 1 expects a VB runtime Err.Number and 2 a Win32 code. Any other type gives only
         ' the number and a colon.
         Dim ErrMsg As String = ""                                                             '文字列集計用
 
         Select Case xType
 
-            Case 1
+            Case ERR_MSG_TYPE_VB
                 Select Case xErrNum
                     Case 51
                         ErrMsg = "内部エラーです。"
@@ -2452,7 +2452,7 @@ ThrowError:
                         ErrMsg = "MSVB Error!! "
                 End Select
 
-            Case 2
+            Case ERR_MSG_TYPE_WINAPI
                 Select Case xErrNum
                     Case -1
                         ErrMsg = "エラー"
@@ -2855,8 +2855,7 @@ ThrowError:
         GetModuleNameFromWindowHandle = ""
         sRet = ""
         If RetVal = -1 Then Exit Function     'ハンドルが見つからなかった
-        ' &H2 is TH32CS_SNAPPROCESS, so the snapshot lists processes only.
-        hSnapShot = CreateToolhelp32Snapshot(&H2, 0)            '実行中プロセスのスナップショットを取得する
+        hSnapShot = CreateToolhelp32Snapshot(TH32CS_SNAPPROCESS, 0)            '実行中プロセスのスナップショットを取得する
         ' Process32First requires Size to be set before the call. Len counts FileName as 260
         ' because of VBFixedString.
         di.Size = Len(di)                                                '構造体のサイズを設定する
