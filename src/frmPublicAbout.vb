@@ -7,7 +7,7 @@ Imports VB = Microsoft.VisualBasic
 Friend Class frmPublicAbout
     Inherits System.Windows.Forms.Form
 
-    Private Sub AppCopyrights_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LblCreator_1.DoubleClick
+    Private Sub LblCreator_1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LblCreator_1.DoubleClick
 
         ' ToOle gives 0x00BBGGRR, so &HC000 is RGB(0,192,0), the designer colour. Each
         ' double-click steps the front label through C000, C0C000, C00000, C000C0, 808080, C0,
@@ -62,7 +62,7 @@ Friend Class frmPublicAbout
     End Sub
 
 
-    Private Sub frmAbout_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPublicAbout_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Call SetWindowCenter(Me)
         Dim bSenarioMode As Boolean = False
         Dim bPortableMode As Boolean = False
@@ -143,7 +143,7 @@ Friend Class frmPublicAbout
     ''' Moving over the background resets every link to &amp;H40C0, which is RGB(192,64,0), the
     ''' designer colour.
     ''' </summary>
-    Private Sub frmAbout_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, GroupBox1.MouseMove, LblInfo.MouseMove, GroupBox2.MouseMove
+    Private Sub frmPublicAbout_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, GroupBox1.MouseMove, LblInfo.MouseMove, GroupBox2.MouseMove
         lblURL_1.ForeColor = System.Drawing.ColorTranslator.FromOle(&H40C0)
         lblURL_2.ForeColor = System.Drawing.ColorTranslator.FromOle(&H40C0)
         Me.LblMail.ForeColor = System.Drawing.ColorTranslator.FromOle(&H40C0)

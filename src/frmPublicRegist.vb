@@ -8,12 +8,12 @@ Friend Class frmPublicRegist
         Me.Close()
     End Sub
 
-    Private Sub frmRegist_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPublicRegist_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Call SetWindowCenter(Me)
         Call SetTabIndexAuto(Me)
     End Sub
 
-    Private Sub Regist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BtnRegist.Click
+    Private Sub BtnRegist_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles BtnRegist.Click
 
         If TxtMailAddress.Text = "" Then
             Call MsgExclamation("メールアドレスを入力してください。")

@@ -1,7 +1,7 @@
 /*
  * Stand-in for kernel32.dll, which Mono on Linux does not have. Mono loads it as libkernel32.so
  * (through LD_LIBRARY_PATH). It holds only what CalvoRo calls:
- *   Sleep - frmPublicRegist.Regist_Click waits before it answers a registration attempt.
+ *   Sleep - frmPublicRegist.BtnRegist_Click waits before it answers a registration attempt.
  */
 #include <stdint.h>
 #include <errno.h>
