@@ -370,7 +370,6 @@ Module PublicModule
         ' window, or a hidden one that is not minimised, gives False.
         Dim bRet As Boolean = False     '戻り値
         Dim iHwnd As IntPtr             '操作対象ウィンドウハンドル
-        Dim iRet As Integer             '戻り値
         Dim sNull As String             'NULL
 
         ' This also overwrites the shared bDebugFlag for the rest of the program.
@@ -392,11 +391,11 @@ Module PublicModule
             ' The beep sounds whenever a window is found, even if neither branch below succeeds.
             If bBeepFlag Then Beep()                    '２重起動時のBeep
             If IsIconic(iHwnd) Then                     'アイコン化されていればアイコンを元に戻す
-                iRet = OpenIcon(iHwnd)
+                Call OpenIcon(iHwnd)
                 bRet = True
             End If
             If IsWindowVisible(iHwnd) = 1 Then
-                iRet = SetForegroundWindow(iHwnd)       '指定されたウインドウを最前面に
+                Call SetForegroundWindow(iHwnd)       '指定されたウインドウを最前面に
                 bRet = True
             End If
         End If
@@ -417,14 +416,11 @@ Module PublicModule
     ' xClassName                      戻り値   クラス名
     '********************************************************************************
     Public Function GetObjectInfoUnderMouse(ByRef xhAppForm As IntPtr, ByRef xhParentForm As IntPtr, ByRef xAppFormName As String, ByRef xhControlHandle As IntPtr, ByRef xControlID As Integer, ByRef xControlLabel As String, ByRef xParentName As String, ByRef xPgmName As String, ByRef xClassName As String, ByRef dPoint_x As Integer, ByRef dPoint_y As Integer) As IntPtr
-        ' All results come back through the ByRef arguments. xResult is never assigned, so the
-        ' return value is always IntPtr.Zero.
-        Dim xResult As IntPtr                                               '戻り値
+        ' All results come back through the ByRef arguments; the return value is always IntPtr.Zero.
         Dim ReturnName As String                                        '取り出した各種名称文字列用
         Dim dpoint As Point                                                 'マウスカーソル位置
         Dim ClassName As String                                            'クラス名
         Dim hList(20) As IntPtr                                            'ウインドウハンドル格納用
-        Dim dList(20) As Point                                            '座標格納用
         Dim dCnt As Integer                                                  'ループカウンタ
         Dim idParent As Integer = -1                                    '親ハンドル番号
         Dim idForm As Integer = 0                                       'フォームの番号
@@ -494,7 +490,7 @@ Module PublicModule
         Call GetClassName(hList(0), ClassName, 128)
         xClassName = GetVBString(ClassName)
 
-        Return xResult
+        Return IntPtr.Zero
     End Function
 
     '********************************************************************************
@@ -689,9 +685,7 @@ Module PublicModule
     '戻り値：なし
     '********************************************************************************
     Public Sub MsgInformation(ByVal xMsg As String)
-        Dim iRet As MsgBoxResult
-
-        iRet = MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "情報")
+        Call MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "情報")
     End Sub
 
     '********************************************************************************
@@ -701,10 +695,8 @@ Module PublicModule
     '戻り値：  なし
     '********************************************************************************
     Public Sub MsgExclamation(ByVal xMsg As String)
-        Dim iRet As MsgBoxResult
-
         If bBeepFlag Then Beep()
-        iRet = MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "注意")
+        Call MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "注意")
         Exit Sub
 
     End Sub
@@ -716,10 +708,8 @@ Module PublicModule
     '戻り値：  なし
     '********************************************************************************
     Public Sub MsgCritical(ByVal xMsg As String)
-        Dim iRet As MsgBoxResult
-
         If bBeepFlag Then Beep()
-        iRet = MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "警告")
+        Call MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "警告")
     End Sub
 
     '********************************************************************************
@@ -729,10 +719,8 @@ Module PublicModule
     '戻り値：  なし
     '********************************************************************************
     Public Sub ReportError(ByVal xMsg As String)
-        Dim iRet As MsgBoxResult
-
         If bBeepFlag Then Beep()
-        iRet = MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "エラー")
+        Call MsgBox(xMsg, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "エラー")
 
     End Sub
 
@@ -744,11 +732,9 @@ Module PublicModule
     '戻り値：  なし
     '********************************************************************************
     Public Sub ReportMSError(ByVal xMsg As String, ByVal ErrType As Integer)
-        Dim iRet As MsgBoxResult
-
         If bBeepFlag Then Beep()
         ' LTrim removes the leading space Str adds, so the text ends like "(53)".
-        iRet = MsgBox(xMsg & " (" & LTrim(Str(ErrType)) & ")", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "エラー")
+        Call MsgBox(xMsg & " (" & LTrim(Str(ErrType)) & ")", MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "エラー")
         Exit Sub
 
     End Sub
@@ -1647,12 +1633,11 @@ ThrowError:
     '********************************************************************************
     Public Function GetTempDir() As String
         Dim sBuf As String        'バッファ用文字列
-        Dim SDummy As Integer        'API戻り値
 
         sBuf = New String(Chr(0), 512)
         ' GetTempPath returns the folder with a trailing backslash. The length it returns is not
         ' checked.
-        SDummy = GetTempPath(512, sBuf)
+        Call GetTempPath(512, sBuf)
         Return GetVBString(sBuf)
 
     End Function
@@ -2101,13 +2086,10 @@ ThrowError:
     Public Function CheckStringIsIP(ByRef xStr As String) As Boolean
         ' A string longer than 15 characters is rejected. 15 is four three-digit parts plus three
         ' dots.
-        Dim f As Boolean                 '処理中　結果用
         Dim n As Short                   'カウンタ
         Dim cnt As Short                 'ドット数
         Dim caAddr(3) As String        '各数値用
         Dim i As Short
-
-        f = False                       'とりあえずFALSE
 
         '*** 長さ、内容がIP Addressらしきものであることを確認する
         If Len(xStr) > 15 Then Exit Function        'Len(100.100.100.100)より長い
@@ -2135,8 +2117,7 @@ ThrowError:
             Next
         Next
 
-        f = True
-        Return f
+        Return True
 
     End Function
 
@@ -2150,7 +2131,6 @@ ThrowError:
     Public Sub InputTxt(ByRef xTxtBox As TextBox, ByRef xFileName As String, Optional ByRef xAddMode As Boolean = False)
         Dim StrBuf As String        '読み込みバッファ
         Dim f As Short              'ファイル番号
-        Dim FirstBuf As Boolean    '最初の読み込み文字列かを示すフラグ
 
         If Not xAddMode Then xTxtBox.Text = ""           '追加モードでない場合テキストボックス初期化
         f = FreeFile()
@@ -2158,7 +2138,6 @@ ThrowError:
 
         FileOpen(f, xFileName, OpenMode.Input)
 
-        FirstBuf = True
         Do While Not EOF(f)
             StrBuf = LineInput(f)
             ' Lines are rejoined with CRLF whatever line endings the file used. In add mode the
@@ -2396,14 +2375,11 @@ ThrowError:
     '戻り値：  TRUE
     '********************************************************************************
     Public Function Swap(ByRef a As Object, ByRef b As Object) As Boolean
-        Dim rRet As Boolean                    '戻り値用
         Dim sBuf As Object                      '処理中バッファ
-        rRet = True
         sBuf = a
         a = b
         b = sBuf
-        ' Always returns True.
-        Return rRet
+        Return True
     End Function
 
     '********************************************************************************
@@ -3114,11 +3090,9 @@ PostProc:
     '戻り値：   TRUE-子コントロールを持つ  FALSE - 持たない
     '********************************************************************************
     Public Function HasChildControls(ByVal Ctrl As Control) As Boolean
-        Dim trueChild As Boolean = True
-
-        ' Each test is True only when the type matches. Subclasses also count, so TabPage,
-        ' FlowLayoutPanel and TableLayoutPanel, which derive from Panel, return True.
-        If (trueChild = (TypeOf Ctrl Is Panel)) OrElse (trueChild = (TypeOf Ctrl Is GroupBox)) OrElse (trueChild = (TypeOf Ctrl Is TabControl)) OrElse (trueChild = (TypeOf Ctrl Is UserControl)) Then Return True Else Return False
+        ' Subclasses also count, so TabPage, FlowLayoutPanel and TableLayoutPanel, which derive
+        ' from Panel, return True.
+        If (TypeOf Ctrl Is Panel) OrElse (TypeOf Ctrl Is GroupBox) OrElse (TypeOf Ctrl Is TabControl) OrElse (TypeOf Ctrl Is UserControl) Then Return True Else Return False
 
     End Function
 
