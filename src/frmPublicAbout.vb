@@ -65,7 +65,6 @@ Friend Class frmPublicAbout
     Private Sub frmPublicAbout_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Call SetWindowCenter(Me)
         Dim bSenarioMode As Boolean = False
-        Dim bPortableMode As Boolean = False
         Dim sPortableMode As String = ""
         ' This scales the first logo image to the 64x64 picture box. frmMain.ilAppLogo must hold
         ' at least one image.
@@ -99,7 +98,6 @@ Friend Class frmPublicAbout
         LblBuild.Text = "  ( Build " & VB.Format(FileTime, "yyyy/MM/dd") & " )"
         LblInfo.Text = "最新バージョンはこちらから。(" & VB.Format(FileTime, "yyyy/MM/dd") & "時点)"
 
-        Dim DialogRet As Boolean = False
         If IsRegisted = False Then
             Me.lblRegistMsg.Text = "本ソフトウェアはシェアウェアです。" & vbCrLf & _
                     "ご利用登録はVectorのシェアレジサービスにてお願い致します。"
@@ -112,15 +110,12 @@ Friend Class frmPublicAbout
             Me.lblRegistMsg.Text = "ご利用登録はVectorのシェアレジサービスまでお願いします。"
         End If
 
-        Dim IsHomePage As Boolean = True
-
         lblURL_1_Title.Text = My.Application.Info.CompanyName & " HP:"
         ' The title is AutoSize, so its Text must be set before its Right is read. The link then
         ' starts 3 px after it.
         lblURL_1.Left = lblURL_1_Title.Right + 3
         lblURL_1.Text = "https://www.nanairo-studio.example/"
 
-        Dim IsHowToUse As Boolean = True
         lblURL_2_Title.Text = PRIBEZO_HP_URL_2_TITLE
         lblURL_2.Left = lblURL_2_Title.Right + 3
         lblURL_2.Text = PRIBEZO_HP_URL_2
@@ -150,18 +145,15 @@ Friend Class frmPublicAbout
     End Sub
 
     Private Sub LblUrl_1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblURL_1.Click
-        Dim Ret As Integer
-        Ret = ShellExecute(Me.Handle.ToInt32, "open", "https://www.nanairo-studio.example/", 1, My.Application.Info.DirectoryPath, 0)
+        Call ShellExecute(Me.Handle.ToInt32, "open", "https://www.nanairo-studio.example/", 1, My.Application.Info.DirectoryPath, 0)
     End Sub
 
     Private Sub LblUrl_2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblURL_2.Click
-        Dim Ret As Integer
-        Ret = ShellExecute(Me.Handle.ToInt32, "open", PRIBEZO_HP_URL_2, 1, My.Application.Info.DirectoryPath, 0)
+        Call ShellExecute(Me.Handle.ToInt32, "open", PRIBEZO_HP_URL_2, 1, My.Application.Info.DirectoryPath, 0)
     End Sub
 
     Private Sub LblMail_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LblMail.Click
-        Dim Ret As Integer
-        Ret = ShellExecute(Me.Handle.ToInt32, "open", "mailto:", 1, My.Application.Info.DirectoryPath, 0)
+        Call ShellExecute(Me.Handle.ToInt32, "open", "mailto:", 1, My.Application.Info.DirectoryPath, 0)
     End Sub
 
     Private Sub LblUrl_1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblURL_1.MouseMove
